@@ -356,9 +356,8 @@ Public Class Form1
 
 
     ''' <summary>
-    ''' Parses decimal text through a NumericUpDown, clamped to ±999999999999999999, and returns it
-    ''' as a Long inside an Object. The +1 then -1 leaves the number unchanged but goes through
-    ''' Value, which parses the Text just set.
+    ''' Parses decimal text, clamped to ±999999999999999999 by the NumericUpDown's range, and returns
+    ''' it as a Long inside an Object. Text that is not a number gives 0.
     ''' </summary>
     Public Function ConvertTextToInteger(ByVal text As String) As Object
 
@@ -366,9 +365,8 @@ Public Class Form1
 
         num_fixer_uppper.Maximum = 999999999999999999D
         num_fixer_uppper.Minimum = -999999999999999999D
-        num_fixer_uppper.Text = text
-        num_fixer_uppper.Value += 1
-        num_fixer_uppper.Value -= 1
+        Dim parsed As Decimal
+        If Decimal.TryParse(text, parsed) Then num_fixer_uppper.Value = Math.Min(Math.Max(parsed, num_fixer_uppper.Minimum), num_fixer_uppper.Maximum)
         Dim new_value As Long
         new_value = Convert.ToInt64(num_fixer_uppper.Value)
         num_fixer_uppper.Dispose()
