@@ -17,6 +17,8 @@ Public Class Form1
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        ' With no zone chosen the offset would land before the first record.
+        If ComboBox1.SelectedIndex = -1 Then Exit Sub
         Dim newfileoffset As Long
         ' Zone records are 68 bytes apart and the combo text is 1-based. For example, zone 3 with
         ' firstchunkoffset 1000 starts at 1000 + 68 * 2 = 1136.
@@ -40,6 +42,7 @@ Public Class Form1
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        If ComboBox1.SelectedIndex = -1 Then Exit Sub
         ' The boxes are zeroed first so that the write sequence below stores zeros, and the form
         ' shows what was written.
         TextBox1.Text = "0"
@@ -84,12 +87,13 @@ Public Class Form1
         dzh = file.ReadSingle
         file.Close()
 
-        TextBox1.Text = dzx
-        TextBox2.Text = dzy
-        TextBox3.Text = dzz
-        TextBox4.Text = dzc
-        TextBox5.Text = dzl
-        TextBox6.Text = dzh
+        ' Shown with a dot, as Val reads it back on save, whatever the locale.
+        TextBox1.Text = dzx.ToString(Globalization.CultureInfo.InvariantCulture)
+        TextBox2.Text = dzy.ToString(Globalization.CultureInfo.InvariantCulture)
+        TextBox3.Text = dzz.ToString(Globalization.CultureInfo.InvariantCulture)
+        TextBox4.Text = dzc.ToString(Globalization.CultureInfo.InvariantCulture)
+        TextBox5.Text = dzl.ToString(Globalization.CultureInfo.InvariantCulture)
+        TextBox6.Text = dzh.ToString(Globalization.CultureInfo.InvariantCulture)
 
     End Sub
 
@@ -133,9 +137,9 @@ Public Class Form1
 
             Me.firstchunkoffset = firstchunkoffset
 
+            Button1.Enabled = True
+            Button2.Enabled = True
         End If
-        Button1.Enabled = True
-        Button2.Enabled = True
     End Sub
 
     Private Sub CloseMapToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseMapToolStripMenuItem1.Click

@@ -78,6 +78,32 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub SaveChanges_UnderACommaLocale_KeepsTheFractions()
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Dim f = ZoneTwo()
+            Dialogs.Answer(Sub() f.Button1.PerformClick())
+            Assert.Equal({2.0F, 2.1F, 2.2F, 2.3F, 2.4F, 2.5F}, Written(2))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SaveAndRemove_WithNoZoneChosen_LeaveTheMapAlone()
+        Dim f As New Form1
+        f.Show()
+        Scenario(2)
+        Open(f)
+        Dim before = File.ReadAllBytes(path)
+        f.TextBox1.Text = "7"
+        Assert.Empty(Dialogs.Answer(Sub() f.Button1.PerformClick()))
+        Assert.Empty(Dialogs.Answer(Sub() f.Button2.PerformClick()))
+        Assert.Equal(before, File.ReadAllBytes(path))
+    End Sub
+
+    <Fact>
     Public Sub RemoveDeathBarrier_WritesZerosAndShowsThem()
         Dim f = ZoneTwo()
         Assert.Equal({"Death Barrier has Been Removed!"}, Dialogs.Answer(Sub() f.Button2.PerformClick()))
