@@ -28,55 +28,58 @@ Public Class H2Map
 #Region "Re-Worked Functions"
         Public Sub LoadH2Map()
             Dim mReader As New System.IO.BinaryReader(New System.IO.FileStream(MapLocation, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read))
-            ' Header fields sit at fixed offsets: index offset, index size and meta size back to
-            ' back from 0x10, the path table offset at 0x2C4, and the null-terminated map name at
-            ' 0x198.
-            mReader.BaseStream.Position = &H10
-            indexOffset = mReader.ReadInt32 : indexSize = mReader.ReadInt32
-            metaSize = mReader.ReadInt32 : mReader.BaseStream.Position = &H2C4
-            fileTableOffset = mReader.ReadInt32 : mReader.BaseStream.Position = &H198
-            Dim c2 As Long, CC As Char = " "
-            'Loadup the map name
-            While CC <> vbNullChar
-                CC = mReader.ReadChar
-                If CC <> vbNullChar Then mapName &= CC
-            End While
-            mReader.BaseStream.Position = indexOffset
-            primaryMagicConstantMagic = mReader.ReadInt32 : mReader.BaseStream.Position += 4
-            objectIndexOffset = mReader.ReadInt32 : mReader.BaseStream.Position += 12
-            objectCount = mReader.ReadInt32
-            ' Tag entries start 0x20 past the index start, plus the gap between the two index
-            ' values. For example, an index at 0x1000 with a gap of 0x10 puts the first entry at
-            ' 0x1030.
-            c2 = indexOffset + &H20 + (objectIndexOffset - primaryMagicConstantMagic)
-            ' Slot 0 and slot objectCount+1 never hold a tag.
-            ReDim H2Tag(0 To objectCount + 1)
-            mReader.BaseStream.Position = c2
-            For i As Integer = 1 To objectCount
-                ' Each entry is 16 bytes: a reversed 4-character class, the ID, the stored meta
-                ' offset and the meta size.
-                H2Tag(i).TagClass = StrReverse(mReader.ReadChars(4)) : H2Tag(i).TagID = mReader.ReadInt32
-                H2Tag(i).MetaOffset = mReader.ReadInt32 : H2Tag(i).MetaSize = mReader.ReadInt32
-            Next
-            ' The first tag's meta is taken to start right after the index. For example, a stored
-            ' offset of 0x80061000 with the index ending at 0x6000 gives a magic of 0x8005B000.
-            mapMagic = H2Tag(1).MetaOffset - (indexOffset + indexSize)
-            mapSecondaryMagic = primaryMagicConstantMagic - indexOffset - &H20
-            For i As Integer = 1 To objectCount
-                ' This must run after mapMagic is computed from the unconverted H2Tag(1).
-                ' Afterwards MetaOffset is a file offset.
-                H2Tag(i).MetaOffset -= mapMagic
-            Next
-            mReader.BaseStream.Position = fileTableOffset
-            ' Paths are read in tag order. The terminating null is kept in each TagPath, so path
-            ' lookups only match strings taken from H2Tag, such as list items.
-            For i As Integer = 1 To objectCount
-                CC = " "
+            Try
+                ' Header fields sit at fixed offsets: index offset, index size and meta size back to
+                ' back from 0x10, the path table offset at 0x2C4, and the null-terminated map name at
+                ' 0x198.
+                mReader.BaseStream.Position = &H10
+                indexOffset = mReader.ReadInt32 : indexSize = mReader.ReadInt32
+                metaSize = mReader.ReadInt32 : mReader.BaseStream.Position = &H2C4
+                fileTableOffset = mReader.ReadInt32 : mReader.BaseStream.Position = &H198
+                Dim c2 As Long, CC As Char = " "
+                'Loadup the map name
                 While CC <> vbNullChar
-                    CC = mReader.ReadChar : H2Tag(i).TagPath &= CC
+                    CC = mReader.ReadChar
+                    If CC <> vbNullChar Then mapName &= CC
                 End While
-            Next
-            mReader.Close()
+                mReader.BaseStream.Position = indexOffset
+                primaryMagicConstantMagic = mReader.ReadInt32 : mReader.BaseStream.Position += 4
+                objectIndexOffset = mReader.ReadInt32 : mReader.BaseStream.Position += 12
+                objectCount = mReader.ReadInt32
+                ' Tag entries start 0x20 past the index start, plus the gap between the two index
+                ' values. For example, an index at 0x1000 with a gap of 0x10 puts the first entry at
+                ' 0x1030.
+                c2 = indexOffset + &H20 + (objectIndexOffset - primaryMagicConstantMagic)
+                ' Slot 0 and slot objectCount+1 never hold a tag.
+                ReDim H2Tag(0 To objectCount + 1)
+                mReader.BaseStream.Position = c2
+                For i As Integer = 1 To objectCount
+                    ' Each entry is 16 bytes: a reversed 4-character class, the ID, the stored meta
+                    ' offset and the meta size.
+                    H2Tag(i).TagClass = StrReverse(mReader.ReadChars(4)) : H2Tag(i).TagID = mReader.ReadInt32
+                    H2Tag(i).MetaOffset = mReader.ReadInt32 : H2Tag(i).MetaSize = mReader.ReadInt32
+                Next
+                ' The first tag's meta is taken to start right after the index. For example, a stored
+                ' offset of 0x80061000 with the index ending at 0x6000 gives a magic of 0x8005B000.
+                mapMagic = H2Tag(1).MetaOffset - (indexOffset + indexSize)
+                mapSecondaryMagic = primaryMagicConstantMagic - indexOffset - &H20
+                For i As Integer = 1 To objectCount
+                    ' This must run after mapMagic is computed from the unconverted H2Tag(1).
+                    ' Afterwards MetaOffset is a file offset.
+                    H2Tag(i).MetaOffset -= mapMagic
+                Next
+                mReader.BaseStream.Position = fileTableOffset
+                ' Paths are read in tag order. The terminating null is kept in each TagPath, so path
+                ' lookups only match strings taken from H2Tag, such as list items.
+                For i As Integer = 1 To objectCount
+                    CC = " "
+                    While CC <> vbNullChar
+                        CC = mReader.ReadChar : H2Tag(i).TagPath &= CC
+                    End While
+                Next
+            Finally
+                mReader.Close()
+            End Try
             MapLoaded = True
         End Sub
         ''' <summary>
@@ -191,67 +194,70 @@ Public Class H2Map
             ReDim H2Dependancy(0 To 1000000), H2LoneID(0 To 1000000), H2Reflexive(0 To 1000000)
             H2DependancyCount = 1 : H2LoneIDCount = 1 : H2ReflexiveCount = 1
             Dim mReader As New System.IO.BinaryReader(New System.IO.FileStream(MapLocation, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read))
-            mReader.BaseStream.Position = metaOffset
-            For I32 As Integer = 0 To metaSize - 4 Step 4
-                mReader.BaseStream.Position = metaOffset + I32
-                LSReadIn = System.Text.Encoding.ASCII.GetString(mReader.ReadBytes(4))
-                LSReadIn = StrReverse(LSReadIn)
-                TagID = mReader.ReadInt32()
-                For I2 As Integer = 0 To objectCount
-                    ' Three outcomes: a class and ID matching a tag is a dependency; an ID of -1
-                    ' with a known class is a null dependency; a matching ID without its class is
-                    ' a lone ID.
-                    If TagID = H2Tag(I2).TagID And LSReadIn = H2Tag(I2).TagClass Then
-                        ' Position minus 8 is the file offset of the class bytes.
-                        H2Dependancy(H2DependancyCount).OffsetFound = mReader.BaseStream.Position - 8
-                        H2Dependancy(H2DependancyCount).TagClass = LSReadIn
-                        H2Dependancy(H2DependancyCount).TagID = TagID
-                        H2Dependancy(H2DependancyCount).TagPath = H2Tag(I2).TagPath
-                        H2DependancyCount += 1 : Exit For
-                    ElseIf TagID = &HFFFFFFFF And LSReadIn = H2Tag(I2).TagClass Then
-                        H2Dependancy(H2DependancyCount).OffsetFound = mReader.BaseStream.Position - 8
-                        H2Dependancy(H2DependancyCount).TagClass = LSReadIn
-                        H2Dependancy(H2DependancyCount).TagID = &HFFFFFFFF
-                        H2Dependancy(H2DependancyCount).TagPath = "Null"
-                        H2DependancyCount += 1 : Exit For
-                    ElseIf TagID = H2Tag(I2).TagID And LSReadIn <> H2Tag(I2).TagClass Then
-                        ' A match whose path is empty is dropped without being recorded.
-                        If H2Tag(I2).TagPath = "" Then Exit For
-                        H2LoneID(H2LoneIDCount).OffsetFound = mReader.BaseStream.Position - 8
-                        H2LoneID(H2LoneIDCount).TagID = TagID
-                        H2LoneID(H2LoneIDCount).TagClass = H2Tag(I2).TagClass
-                        H2LoneID(H2LoneIDCount).TagPath = H2Tag(I2).TagPath
-                        H2LoneIDCount += 1 : Exit For
+            Try
+                mReader.BaseStream.Position = metaOffset
+                For I32 As Integer = 0 To metaSize - 4 Step 4
+                    mReader.BaseStream.Position = metaOffset + I32
+                    LSReadIn = System.Text.Encoding.ASCII.GetString(mReader.ReadBytes(4))
+                    LSReadIn = StrReverse(LSReadIn)
+                    TagID = mReader.ReadInt32()
+                    For I2 As Integer = 0 To objectCount
+                        ' Three outcomes: a class and ID matching a tag is a dependency; an ID of -1
+                        ' with a known class is a null dependency; a matching ID without its class is
+                        ' a lone ID.
+                        If TagID = H2Tag(I2).TagID And LSReadIn = H2Tag(I2).TagClass Then
+                            ' Position minus 8 is the file offset of the class bytes.
+                            H2Dependancy(H2DependancyCount).OffsetFound = mReader.BaseStream.Position - 8
+                            H2Dependancy(H2DependancyCount).TagClass = LSReadIn
+                            H2Dependancy(H2DependancyCount).TagID = TagID
+                            H2Dependancy(H2DependancyCount).TagPath = H2Tag(I2).TagPath
+                            H2DependancyCount += 1 : Exit For
+                        ElseIf TagID = &HFFFFFFFF And LSReadIn = H2Tag(I2).TagClass Then
+                            H2Dependancy(H2DependancyCount).OffsetFound = mReader.BaseStream.Position - 8
+                            H2Dependancy(H2DependancyCount).TagClass = LSReadIn
+                            H2Dependancy(H2DependancyCount).TagID = &HFFFFFFFF
+                            H2Dependancy(H2DependancyCount).TagPath = "Null"
+                            H2DependancyCount += 1 : Exit For
+                        ElseIf TagID = H2Tag(I2).TagID And LSReadIn <> H2Tag(I2).TagClass Then
+                            ' A match whose path is empty is dropped without being recorded.
+                            If H2Tag(I2).TagPath = "" Then Exit For
+                            H2LoneID(H2LoneIDCount).OffsetFound = mReader.BaseStream.Position - 8
+                            H2LoneID(H2LoneIDCount).TagID = TagID
+                            H2LoneID(H2LoneIDCount).TagClass = H2Tag(I2).TagClass
+                            H2LoneID(H2LoneIDCount).TagPath = H2Tag(I2).TagPath
+                            H2LoneIDCount += 1 : Exit For
+                        End If
+                    Next
+                Next
+
+                mReader.BaseStream.Position = metaOffset
+                Dim PointerCheck As Long 'Used to check if the pointer in a chunk is for the meta of the tag
+                'Find out if any of the chunks point to a location in the meta
+                For i32 As Integer = 0 To metaSize - 4 Step 4
+                    mReader.BaseStream.Position = metaOffset + i32
+                    ' A word counts as a reflexive pointer when, after mapMagic is subtracted, it
+                    ' lands inside this meta, end included. Its chunk count is read from the 4 bytes
+                    ' before it. For example, with meta at 0x2000 and size 0x100, a pointer at 0x2010
+                    ' landing on 0x2040 gives a reflexive at 0x200C.
+                    PointerCheck = mReader.ReadInt32 - mapMagic
+                    If PointerCheck >= metaOffset And PointerCheck <= metaOffset + metaSize Then
+                        mReader.BaseStream.Position = metaOffset + i32 - 4
+                        Dim chunkCount As Integer = mReader.ReadInt32
+                        H2Reflexive(H2ReflexiveCount).Location = metaOffset + i32 - 4
+                        H2Reflexive(H2ReflexiveCount).ChunkCount = chunkCount
+                        H2Reflexive(H2ReflexiveCount).Translation = PointerCheck : H2ReflexiveCount += 1
                     End If
                 Next
-            Next
 
-            mReader.BaseStream.Position = metaOffset
-            Dim PointerCheck As Long 'Used to check if the pointer in a chunk is for the meta of the tag
-            'Find out if any of the chunks point to a location in the meta
-            For i32 As Integer = 0 To metaSize - 4 Step 4
-                mReader.BaseStream.Position = metaOffset + i32
-                ' A word counts as a reflexive pointer when, after mapMagic is subtracted, it
-                ' lands inside this meta, end included. Its chunk count is read from the 4 bytes
-                ' before it. For example, with meta at 0x2000 and size 0x100, a pointer at 0x2010
-                ' landing on 0x2040 gives a reflexive at 0x200C.
-                PointerCheck = mReader.ReadInt32 - mapMagic
-                If PointerCheck >= metaOffset And PointerCheck <= metaOffset + metaSize Then
-                    mReader.BaseStream.Position = metaOffset + i32 - 4
-                    Dim chunkCount As Integer = mReader.ReadInt32
-                    H2Reflexive(H2ReflexiveCount).Location = metaOffset + i32 - 4
-                    H2Reflexive(H2ReflexiveCount).ChunkCount = chunkCount
-                    H2Reflexive(H2ReflexiveCount).Translation = PointerCheck : H2ReflexiveCount += 1
-                End If
-            Next
-
-            ' The counters ended one past the last entry. After this they equal both the number
-            ' found and the last used index.
-            H2DependancyCount -= 1 : H2LoneIDCount -= 1 : H2ReflexiveCount -= 1
-            ReDim Preserve H2Dependancy(0 To H2DependancyCount)
-            ReDim Preserve H2LoneID(0 To H2LoneIDCount)
-            ReDim Preserve H2Reflexive(0 To H2ReflexiveCount)
-            mReader.Close()
+                ' The counters ended one past the last entry. After this they equal both the number
+                ' found and the last used index.
+                H2DependancyCount -= 1 : H2LoneIDCount -= 1 : H2ReflexiveCount -= 1
+                ReDim Preserve H2Dependancy(0 To H2DependancyCount)
+                ReDim Preserve H2LoneID(0 To H2LoneIDCount)
+                ReDim Preserve H2Reflexive(0 To H2ReflexiveCount)
+            Finally
+                mReader.Close()
+            End Try
         End Sub
         Public Sub LoadDepLoneIDAndReflexIntoListView(ByVal ListView1 As ListBox, ByVal ListType As Integer)
             ListView1.Items.Clear()

@@ -6,6 +6,8 @@ Public Class OForm
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         If TrackBar1.Value = 100 Then
+            ' Keeps FormClosed from restoring Original.
+            Change = True
             If File.Exists(Form1.Opac) Then
                 File.Delete(Form1.Opac)
             End If

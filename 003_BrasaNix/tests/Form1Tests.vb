@@ -101,6 +101,14 @@ Public Class Form1Tests
             Forms.Form1 = Nothing
             Forms.Form1.Show()
             Assert.Equal(0.7, Forms.Form1.Opacity, 2)
+
+            ' Slid back to 100, the window turns opaque and the setting is removed.
+            Forms.Form1.OpacityToolStripMenuItem.PerformClick()
+            Forms.OForm.TrackBar1.Value = 100
+            GetType(TrackBar).GetMethod("OnScroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Forms.OForm.TrackBar1, {EventArgs.Empty})
+            Forms.OForm.Button1.PerformClick()
+            Assert.Equal(1.0, Forms.Form1.Opacity)
+            Assert.False(File.Exists(Path.Combine(settings, "Opacity.dat")))
         Finally
             Forms.Form1 = Nothing : Forms.OForm = Nothing
             File.Delete(Path.Combine(settings, "Opacity.dat"))
