@@ -36,8 +36,8 @@ Public Class Form1
         Assistant = Application.StartupPath & "\Weather Assistant.dll"
 
         ' The template is read from WeatherAssistant.dll and decoded into "Weather Assistant.dll"
-        ' (with a space). The decoded copy is deleted once the XML edits finish.
-        Crypt(RAssistant, Assistant)
+        ' (with a space) once both files are found. The decoded copy is deleted once the XML edits
+        ' finish.
         If File.Exists(sbsp) = False Then
             MsgBox("The .sbsp Was not found.")
 
@@ -48,6 +48,7 @@ Public Class Form1
 
             Exit Sub
         End If
+        Crypt(RAssistant, Assistant)
         ' Template layout as used below: bytes 0-135 are appended to the .sbsp, and bytes 136-537
         ' go into the XML.
         Dim AssistantReader As New BinaryReader(New FileStream(Assistant, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite))
