@@ -101,6 +101,8 @@ Public Class Form1
         Dim OPEN As New OpenFileDialog
         OPEN.Filter = "Halo 2 Map (*.map)|*.map"
         If OPEN.ShowDialog = Windows.Forms.DialogResult.OK Then
+            ' Off until the new map's zones are listed, or they would write at the old map's offsets.
+            Button1.Enabled = False : Button2.Enabled = False
             HaloMap.MapLocation = OPEN.FileName
             HaloMap.LoadH2Map()
             Dim scenterID As Integer = 0

@@ -61,6 +61,12 @@ Public Class Form1Tests
         Assert.Empty(Open(f))
         Assert.Equal({1, 2, 3}, f.ComboBox1.Items.Cast(Of Integer))
         Assert.True(f.Button1.Enabled And f.Button2.Enabled)
+
+        ' A map without a scenario, opened next, leaves nothing to save into it.
+        map = New TestMap
+        map.Add("bitm", "bitmaps\one", &HE0000002, 16)
+        Assert.Equal({"Sorry but there was an error."}, Open(f))
+        Assert.False(f.Button1.Enabled Or f.Button2.Enabled)
     End Sub
 
     <Fact>
