@@ -70,47 +70,54 @@ Public Class Form1
         ' This relies on the attribute order and spacing being fixed. Each ReadChar is stepped
         ' back one byte and re-read as a byte, which assumes one byte per character. The scan
         ' stops after the 5th space.
-        For scan As Integer = 0 To 99999
-            Char1 = XMLReader.ReadChar
-            If Char1 = " " Then
-                XMLWeatherOffset = XMLWeatherOffset + 1
-                If XMLWeatherOffset = 5 Then
-                    XMLReader.BaseStream.Position = XMLReader.BaseStream.Position + 7
-                    For x As Integer = 0 To 9999999
-                        Char1 = XMLReader.ReadChar
-                        XMLReader.BaseStream.Position = XMLReader.BaseStream.Position - 1
-                        Dim checkbyte2 As Byte = XMLReader.ReadByte
-                        If checkbyte2 = 34 Then Exit For
-                        XMLMagicC = XMLMagicC & Char1
-                    Next
-                    Exit For
+        Try
+            For scan As Integer = 0 To 99999
+                Char1 = XMLReader.ReadChar
+                If Char1 = " " Then
+                    XMLWeatherOffset = XMLWeatherOffset + 1
+                    If XMLWeatherOffset = 5 Then
+                        XMLReader.BaseStream.Position = XMLReader.BaseStream.Position + 7
+                        For x As Integer = 0 To 9999999
+                            Char1 = XMLReader.ReadChar
+                            XMLReader.BaseStream.Position = XMLReader.BaseStream.Position - 1
+                            Dim checkbyte2 As Byte = XMLReader.ReadByte
+                            If checkbyte2 = 34 Then Exit For
+                            XMLMagicC = XMLMagicC & Char1
+                        Next
+                        Exit For
+                    End If
+                    If XMLWeatherOffset = 4 Then
+                        XMLReader.BaseStream.Position = XMLReader.BaseStream.Position + 6
+                        ' Position of the first digit of the size value; the new size is written back
+                        ' over it. This relies on every later insertion, all counted back from the
+                        ' end, lying after it.
+                        SizeOffset = XMLReader.BaseStream.Position
+                        For x As Integer = 0 To 999999
+                            Char1 = XMLReader.ReadChar
+                            XMLReader.BaseStream.Position = XMLReader.BaseStream.Position - 1
+                            Dim checkbyte As Byte = XMLReader.ReadByte
+                            If checkbyte = 34 Then Exit For
+                            checksize = checksize & Char1
+                        Next
+                    End If
+                    If XMLWeatherOffset = 3 Then
+                        XMLReader.BaseStream.Position = XMLReader.BaseStream.Position + 8
+                        For x As Integer = 0 To 9999999
+                            Char1 = XMLReader.ReadChar
+                            XMLReader.BaseStream.Position = XMLReader.BaseStream.Position - 1
+                            Dim checkbyte As Byte = XMLReader.ReadByte
+                            If checkbyte = 34 Then Exit For
+                            XMLOffsetC = XMLOffsetC & Char1
+                        Next
+                    End If
                 End If
-                If XMLWeatherOffset = 4 Then
-                    XMLReader.BaseStream.Position = XMLReader.BaseStream.Position + 6
-                    ' Position of the first digit of the size value; the new size is written back
-                    ' over it. This relies on every later insertion, all counted back from the
-                    ' end, lying after it.
-                    SizeOffset = XMLReader.BaseStream.Position
-                    For x As Integer = 0 To 999999
-                        Char1 = XMLReader.ReadChar
-                        XMLReader.BaseStream.Position = XMLReader.BaseStream.Position - 1
-                        Dim checkbyte As Byte = XMLReader.ReadByte
-                        If checkbyte = 34 Then Exit For
-                        checksize = checksize & Char1
-                    Next
-                End If
-                If XMLWeatherOffset = 3 Then
-                    XMLReader.BaseStream.Position = XMLReader.BaseStream.Position + 8
-                    For x As Integer = 0 To 9999999
-                        Char1 = XMLReader.ReadChar
-                        XMLReader.BaseStream.Position = XMLReader.BaseStream.Position - 1
-                        Dim checkbyte As Byte = XMLReader.ReadByte
-                        If checkbyte = 34 Then Exit For
-                        XMLOffsetC = XMLOffsetC & Char1
-                    Next
-                End If
-            End If
-        Next
+            Next
+        Catch
+            ' A scan that runs past the end leaves no file open and no decoded copy behind.
+            XMLReader.Close() : BSPReader.Close() : AssistantReader.Close()
+            File.Delete(Assistant)
+            Throw
+        End Try
 
 
         Magic = ConvertTextToInteger(XMLMagicC)
