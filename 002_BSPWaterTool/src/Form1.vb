@@ -239,13 +239,13 @@ Public Class Form1
         AssistantReader.Close()
 
         Dim XMLAddressPosition As Integer
-        Dim zeroorone As String = WeatherMetaOffset + 36
+        Dim weatheraddress As String = WeatherMetaOffset + 36
         ' This position and the weather offset below are counted from the end, inside the 402-byte
         ' block just written: Length - 372 is 37 bytes into it. Inserting the address digits here
         ' lies before the offset field, so FileLen - 143 still lands at the same place in the
         ' block.
         XMLAddressPosition = FileLen(sbspxml) - 372
-        Insert(XMLAddressPosition, zeroorone.Length, sbspxml)
+        Insert(XMLAddressPosition, weatheraddress.Length, sbspxml)
 
         Dim XMLweatheraddressWriter As BinaryWriter = _
              New BinaryWriter(New FileStream(sbspxml, FileMode.Open, _
@@ -258,7 +258,7 @@ Public Class Form1
                                          FileAccess.ReadWrite, FileShare.ReadWrite))
         tempweatheraddressWriter.BaseStream.Position = 0
 
-        tempweatheraddressWriter.Write(zeroorone)
+        tempweatheraddressWriter.Write(weatheraddress)
         tempweatheraddressWriter.Close()
 
         Dim tempweatheraddressreader As BinaryReader = _
@@ -277,8 +277,8 @@ Public Class Form1
         ''''Set Xml WeatherMeta Offset###
         Dim XMLoffset As Integer
         XMLoffset = FileLen(sbspxml) - 143
-        Dim zeroorone2 As String = WeatherMetaOffset
-        Insert(XMLoffset, zeroorone2.Length, sbspxml)
+        Dim weatheroffset As String = WeatherMetaOffset
+        Insert(XMLoffset, weatheroffset.Length, sbspxml)
         Dim XMLweatheroffsetWriter As BinaryWriter = _
             New BinaryWriter(New FileStream(sbspxml, FileMode.Open, _
                                         FileAccess.ReadWrite, FileShare.ReadWrite))
@@ -287,7 +287,7 @@ Public Class Form1
              New BinaryWriter(New FileStream(Application.StartupPath & "4.5", FileMode.OpenOrCreate, _
                                          FileAccess.ReadWrite, FileShare.ReadWrite))
         tempweatheroffsetWriter.BaseStream.Position = 0
-        tempweatheroffsetWriter.Write(zeroorone2)
+        tempweatheroffsetWriter.Write(weatheroffset)
         tempweatheroffsetWriter.Close()
         Dim tempweatheroffsetreader As BinaryReader = _
             New BinaryReader(New FileStream(Application.StartupPath & "4.5", FileMode.Open, _
