@@ -202,7 +202,7 @@ Public Class Form1
 
         ' Magic 1000, Offset 200 and a block appended at 5000 give 6200.
         Dim WaterRelatedOffset As Long = Magic + Offset
-        Dim RealMagic As Long = WaterRelatedOffset + WeatherMetaOffset - 0
+        Dim RealMagic As Long = WaterRelatedOffset + WeatherMetaOffset
         BSPWriter.Write(RealMagic)
 
         BSPWriter.BaseStream.Position = BSPWriter.BaseStream.Length
@@ -212,7 +212,7 @@ Public Class Form1
         ' (2288 zeros), and 8192 becomes 12288 (a full 4096). Only multiples up to 4096 times the
         ' template length are tried; past that, no padding is added.
         For i As Integer = 1 To AssistantReader.BaseStream.Length
-            If (4096 * i) > BSPWriter.BaseStream.Length Then zerosneeded = 4096 * i - BSPWriter.BaseStream.Length : Exit For
+            If (offmod * i) > BSPWriter.BaseStream.Length Then zerosneeded = offmod * i - BSPWriter.BaseStream.Length : Exit For
         Next
         For i As Integer = 0 To zerosneeded - 1
             Dim byte00 As Byte = 0
@@ -311,12 +311,11 @@ Public Class Form1
 
         End If
 
-        Dim newsizetext As String = NewSize
         Dim newsizewriter As BinaryWriter = _
             New BinaryWriter(New FileStream(Application.StartupPath & "4.5", FileMode.OpenOrCreate, _
                                         FileAccess.ReadWrite, FileShare.ReadWrite))
         newsizewriter.BaseStream.Position = 0
-        newsizewriter.Write(newsizetext)
+        newsizewriter.Write(newsizestr)
         newsizewriter.Close()
         Dim newsizereader As BinaryReader = New BinaryReader(New FileStream(Application.StartupPath & "4.5", FileMode.Open, _
                                              FileAccess.ReadWrite, FileShare.ReadWrite))
