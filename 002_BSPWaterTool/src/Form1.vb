@@ -352,8 +352,8 @@ Public Class Form1
         For i2 As Integer = 0 To NewMagicWaterEx - 1
             reflexiveMFix.BaseStream.Position = NewMagicWaterAddress + i2 * 176
             reflexiveMFix.BaseStream.Position = reflexiveMFix.BaseStream.Position + 118
-            Dim byte00 As Int16 = 0
-            reflexiveMFix.Write(byte00) ''Transparancy's not good for gears.''
+            Dim zero As Int16 = 0
+            reflexiveMFix.Write(zero) ''Transparancy's not good for gears.''
         Next
         reflexiveMFix.Close()
 
