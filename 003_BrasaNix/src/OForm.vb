@@ -24,8 +24,8 @@ Public Class OForm
             Try
                 Dim saveFile As New IO.BinaryWriter(New IO.FileStream(Form1.Opac, FileMode.OpenOrCreate, FileAccess.Write, FileShare.ReadWrite))
                 ' Written as a length-prefixed string, such as "85", not as an integer.
-                Dim valve As String = TrackBar1.Value
-                saveFile.Write(valve)
+                Dim percent As String = TrackBar1.Value
+                saveFile.Write(percent)
                 saveFile.Close()
                 Me.Close()
             Catch ex As Exception
